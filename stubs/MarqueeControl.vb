@@ -94,6 +94,7 @@ Namespace Eagle.Components
         ' Pixels the caption moves each step.
         Public Property MarqueeScrollAmount As Integer
 
+        ' Only right to left, the one direction that ralmeBex uses.
         Public Property MarqueeDirection As Constants_MarqueeDirection
 
         ' Scrolling starts from the right edge; a still caption stands at the left.
@@ -136,16 +137,9 @@ Namespace Eagle.Components
         Private Sub mTimer_Tick(sender As Object, e As EventArgs) Handles mTimer.Tick
             Dim width As Integer = TextRenderer.MeasureText(mCaption, Me.Font).Width
             Dim visible As Integer = Me.TextArea().Width
-            Dim ended As Boolean
-            If MarqueeDirection = Constants_MarqueeDirection.MarqueeRightToLeft Then
-                mOffset -= MarqueeScrollAmount
-                ended = mOffset + width <= 0
-                If ended Then mOffset = visible
-            Else
-                mOffset += MarqueeScrollAmount
-                ended = mOffset >= visible
-                If ended Then mOffset = -width
-            End If
+            mOffset -= MarqueeScrollAmount
+            Dim ended As Boolean = mOffset + width <= 0
+            If ended Then mOffset = visible
             Me.Invalidate()
             If ended Then RaiseEvent MarqueeCycleEnd()
         End Sub

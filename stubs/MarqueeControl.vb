@@ -151,7 +151,6 @@ Namespace Eagle.Components
             DrawBevel(g, area, mBevelOuter)
             area.Inflate(-mBorderWidth, -mBorderWidth)
             DrawBevel(g, area, mBevelInner)
-            area = Me.TextArea()
             g.SetClip(area)
             Dim height As Integer = TextRenderer.MeasureText(mCaption, Me.Font).Height
             TextRenderer.DrawText(g, mCaption, Me.Font, New Point(area.Left + mOffset, area.Top + (area.Height - height) \ 2), Me.ForeColor, TextFormatFlags.NoPrefix)

@@ -55,8 +55,8 @@ Partial Public Class mrqMarquee
 
                     Me.panMarquee.BorderWidth = 2
                     Me.panMarquee.BevelWidth = 1
-                    Me.panMarquee.BevelInner = CType(1, CodeArchitects.VB6Library.Threed.Constants_Bevel)
-                    Me.panMarquee.BevelOuter = CType(2, CodeArchitects.VB6Library.Threed.Constants_Bevel)
+                    Me.panMarquee.BevelInner = CodeArchitects.VB6Library.Threed.Constants_Bevel.BevelInset
+                    Me.panMarquee.BevelOuter = CodeArchitects.VB6Library.Threed.Constants_Bevel.BevelRaised
 
                 ' Every value other than the 3D one, including NONE, removes the border and both
                 ' bevels.
@@ -64,8 +64,8 @@ Partial Public Class mrqMarquee
 
                     Me.panMarquee.BorderWidth = 0
                     Me.panMarquee.BevelWidth = 0
-                    Me.panMarquee.BevelInner = CType(0, CodeArchitects.VB6Library.Threed.Constants_Bevel)
-                    Me.panMarquee.BevelOuter = CType(0, CodeArchitects.VB6Library.Threed.Constants_Bevel)
+                    Me.panMarquee.BevelInner = CodeArchitects.VB6Library.Threed.Constants_Bevel.BevelNone
+                    Me.panMarquee.BevelOuter = CodeArchitects.VB6Library.Threed.Constants_Bevel.BevelNone
 
             End Select
 
@@ -92,11 +92,10 @@ Partial Public Class mrqMarquee
         Set(ByVal value As Boolean)
 
             If value Then
-                ' Style 1 scrolls and style 0 stops, so this is what actually halts the marquee
-                ' when the control is disabled.
-                Me.panMarquee.MarqueeStyle = CType(1, CodeArchitects.VB6Library.Threed.Constants_MarqueeStyle)
+                ' The marquee scrolls while the control is enabled and stands still otherwise.
+                Me.panMarquee.MarqueeStyle = CodeArchitects.VB6Library.Threed.Constants_MarqueeStyle.MarqueeScrolling
             Else
-                Me.panMarquee.MarqueeStyle = CType(0, CodeArchitects.VB6Library.Threed.Constants_MarqueeStyle)
+                Me.panMarquee.MarqueeStyle = CodeArchitects.VB6Library.Threed.Constants_MarqueeStyle.MarqueeStill
             End If
 
             MyBase.Enabled = value
@@ -207,10 +206,10 @@ Partial Public Class mrqMarquee
 
         ' Need to be distincted here since the new non-unicode Version 6
         Me.panMarquee.Align = CodeArchitects.VB6Library.VBRUN.AlignConstants.vbAlignNone
-        Me.panMarquee.MarqueeDirection = CType(0, CodeArchitects.VB6Library.Threed.Constants_MarqueeDirection)
-        ' Scrolling starts switched off, which is the same style value the Enabled setter uses
-        ' when disabled. It only starts once Enabled is set to True.
-        Me.panMarquee.MarqueeStyle = CType(0, CodeArchitects.VB6Library.Threed.Constants_MarqueeStyle)
+        Me.panMarquee.MarqueeDirection = CodeArchitects.VB6Library.Threed.Constants_MarqueeDirection.MarqueeRightToLeft
+        ' Scrolling starts switched off, as the Enabled setter leaves it when disabled. It only
+        ' starts once Enabled is set to True.
+        Me.panMarquee.MarqueeStyle = CodeArchitects.VB6Library.Threed.Constants_MarqueeStyle.MarqueeStill
         ' The base control never draws a border, so the only visible frame is the panel's bevel,
         ' chosen through BorderStyle.
         MyBase.BorderStyle = CodeArchitects.VB6Library.VB6BorderStyleConstants.vbBSNone

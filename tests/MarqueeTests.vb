@@ -25,14 +25,14 @@ Public Class MarqueeTests
             Assert.Equal(emrqMARQUEE_SPEED.lgMRQ_MARQUEE_SPEED_CDD, designed.MarqueeSpeed)
             Assert.Equal(100, Panel(designed).MarqueeDelay)
             Assert.Equal(0, Panel(designed).BevelWidth)
-            Assert.Equal(0, CInt(Panel(designed).MarqueeStyle))
+            Assert.Equal(Constants_MarqueeStyle.MarqueeStill, Panel(designed).MarqueeStyle)
         End Using
 
         Dim inCode As New mrqMarquee()
         Using ShownOnForm(inCode)
             Assert.Equal(120, Panel(inCode).MarqueeDelay)
             Assert.Equal(12, Panel(inCode).MarqueeScrollAmount)
-            Assert.Equal(0, CInt(Panel(inCode).MarqueeStyle))
+            Assert.Equal(Constants_MarqueeStyle.MarqueeStill, Panel(inCode).MarqueeStyle)
         End Using
     End Sub
 
@@ -82,10 +82,10 @@ Public Class MarqueeTests
     Public Sub EnabledStartsAndStopsTheScrolling()
         Dim marquee As New mrqMarquee()
         marquee.Enabled = True
-        Assert.Equal(1, CInt(Panel(marquee).MarqueeStyle))
+        Assert.Equal(Constants_MarqueeStyle.MarqueeScrolling, Panel(marquee).MarqueeStyle)
 
         marquee.Enabled = False
-        Assert.Equal(0, CInt(Panel(marquee).MarqueeStyle))
+        Assert.Equal(Constants_MarqueeStyle.MarqueeStill, Panel(marquee).MarqueeStyle)
         Assert.False(marquee.Enabled)
         Assert.False(Panel(marquee).Enabled)
     End Sub

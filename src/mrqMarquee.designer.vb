@@ -44,7 +44,6 @@ Partial Class mrqMarquee
 	<System.Diagnostics.DebuggerStepThrough()> _
 	Private Sub InitializeComponent()
 		Me.components = New System.ComponentModel.Container()
-		Dim resources As System.Resources.ResourceManager = New System.Resources.ResourceManager(GetType(mrqMarquee))
 		Me.panMarquee = New Eagle.Components.MarqueeControl()
 		Me.SuspendLayout()
 		'

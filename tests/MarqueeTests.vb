@@ -14,7 +14,7 @@ Public Class MarqueeTests
         Return form
     End Function
 
-    ' Job 1: defaults applied once; a value set after BeginInit survives loading (Bug #3100).
+    ' Defaults applied once; a value set after BeginInit survives loading (Bug #3100).
     <Fact>
     Public Sub PutOnAFormAppliesTheDefaultsOnce()
         Dim designed As New mrqMarquee()
@@ -36,7 +36,7 @@ Public Class MarqueeTests
         End Using
     End Sub
 
-    ' Job 2: the colours, font and caption live on the inner panel.
+    ' The colours, font and caption live on the inner panel.
     <Fact>
     Public Sub LooksAreKeptOnThePanel()
         Dim marquee As New mrqMarquee()
@@ -51,7 +51,7 @@ Public Class MarqueeTests
         Assert.Equal(Color.Navy, Panel(marquee).BackColor)
     End Sub
 
-    ' Job 3: the 3D value draws a bevelled frame (border, bevel width, inner, outer), any other
+    ' The 3D value draws a bevelled frame (border, bevel width, inner, outer), any other
     ' value takes it away.
     <Fact>
     Public Sub BorderStyleSetsAndRemovesTheFrame()
@@ -63,7 +63,7 @@ Public Class MarqueeTests
         Assert.Equal("0 0 0 0", frame())
     End Sub
 
-    ' Job 4: the two speeds set delay and step; any other value leaves them as they were.
+    ' The two speeds set delay and step; any other value leaves them as they were.
     <Fact>
     Public Sub MarqueeSpeedSetsDelayAndStep()
         Dim marquee As New mrqMarquee()
@@ -77,7 +77,7 @@ Public Class MarqueeTests
         Assert.Equal(5, Panel(marquee).MarqueeScrollAmount)
     End Sub
 
-    ' Job 5: Enabled starts and stops the scrolling.
+    ' Enabled starts and stops the scrolling.
     <Fact>
     Public Sub EnabledStartsAndStopsTheScrolling()
         Dim marquee As New mrqMarquee()
@@ -90,7 +90,7 @@ Public Class MarqueeTests
         Assert.False(Panel(marquee).Enabled)
     End Sub
 
-    ' Job 6: a full pass of the caption reaches the host as MarqueeCycleEnd from the control.
+    ' A full pass of the caption reaches the host as MarqueeCycleEnd from the control.
     <Fact>
     Public Sub ScrollingEndsACycle()
         Dim marquee As New mrqMarquee()
@@ -108,7 +108,7 @@ Public Class MarqueeTests
         Assert.Same(marquee, sender)
     End Sub
 
-    ' Job 7: the panel's mouse events reach the host from the control, X and Y in twips.
+    ' The panel's mouse events reach the host from the control, X and Y in twips.
     <Fact>
     Public Sub MouseEventsReachTheHost()
         Dim marquee As New mrqMarquee()
@@ -123,7 +123,7 @@ Public Class MarqueeTests
         Assert.Equal({String.Join(" ", "down", True, 1, 0, 10 * twips, 4 * twips), String.Join(" ", "move", True, 2, 0, 10 * twips, 4 * twips)}, seen)
     End Sub
 
-    ' Job 8: the inner panel always fills the control.
+    ' The inner panel always fills the control.
     <Fact>
     Public Sub ThePanelFillsTheControl()
         Dim marquee As New mrqMarquee()
